@@ -592,7 +592,7 @@ Public Class frmMain
         SevenZip.SevenZipBase.SetLibraryPath(seveneZip)
         Dim myextract As SevenZipExtractor
         Dim image1 As System.Drawing.Bitmap
-        myextract = New SevenZipExtractor(frmMaterials.myprm, "YOUR-ARCHIVE-PASSWORD")
+        myextract = New SevenZipExtractor(frmMaterials.myprm, "ARCHIVE_PASSWORD")
         Dim memstream As New MemoryStream
         ' The archive entry must be named exactly "<material name>.jpg".
         myextract.ExtractFile(mymatname & ".jpg", memstream)

@@ -197,6 +197,8 @@ Public Class frmMaterials
             ' If not, add it.
             If Not match Then
                 Dim tnode As TreeNode = parent_nodes.Add(fields(field_num).Trim(" "c))
+                ' A new Grade node starts its Tag with the row's own name.
+                If field_num = 3 Then tnode.Tag = fields(field_num + 1)
 
                 ' Process this node's children.
                 MakeTreeViewPath(tnode.Nodes, fields, field_num + 1)

@@ -40,7 +40,7 @@ Namespace Eyeshot.Entities
 
         Public Property Vertices As Point3D()
         Public Property Triangles As IndexTriangle()
-        Friend MaterialName As String
+        Public Property MaterialName As String
 
         Public Sub New()
             Me.New(0, 0, natureType.RichSmooth)
