@@ -99,3 +99,38 @@ Friend Module Dialogs
         timer.Start()
     End Sub
 End Module
+
+''' <summary>A part data set made by a test: the pointer file in Mono's CommonApplicationData (the
+''' one there before is put back on Dispose), a symbols folder and ACME's cross reference.</summary>
+Friend Class PartData
+    Implements IDisposable
+    Public Shared ReadOnly PointerFile As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "LanleVel", "PSSymbolsPointer.ini")
+    Private ReadOnly saved As String
+    Public ReadOnly Symbols As String = TempFolder("symbols")
+    Public ReadOnly Support As String = TempFolder("support")
+
+    ''' <summary>ACME's parts P1 (symbols P1_2D, P1_3D) and P2 (symbols Q2_2D, Q2_3D).</summary>
+    Public Sub New(Optional symbolsPath As Boolean = True)
+        saved = If(IO.File.Exists(PointerFile), IO.File.ReadAllText(PointerFile), Nothing)
+        Directory.CreateDirectory(Path.GetDirectoryName(PointerFile))
+        IO.File.WriteAllText(PointerFile, String.Format("[syladssymbols]{0}path = {1}{0}[MfgSupportFiles]{0}Path={2}{0}", vbCrLf, If(symbolsPath, Symbols, ""), Support))
+        IO.File.WriteAllLines(Path.Combine(Support, "ACME.XRF"), {"P1,CatA,P1_2D,P1_3D", "P2,CatB,Q2_2D,Q2_3D"})
+        clsXRF.DelTempFiles()
+    End Sub
+
+    ''' <summary>A PSM archive in the symbols folder holding the named symbols, each a DXF of as
+    ''' many lines as given.</summary>
+    Public Sub AddPsm(psm As String, ParamArray names() As String)
+        Dim files As New List(Of String)
+        For Each symbol In names
+            Dim lines As Integer = CInt(symbol.Split(":"c)(1))
+            Dim entities() As String = Enumerable.Range(1, lines).Select(Function(i) String.Format("EDGES|0,{0},0|10,{0},0", i)).ToArray()
+            files.Add(WriteDxf(Path.Combine(TempFolder("dxf-" & psm), symbol.Split(":"c)(0) & ".dxf"), {"EDGES:3"}, entities))
+        Next
+        Make7z(Path.Combine(Symbols, psm), "", files.ToArray())
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If saved Is Nothing Then IO.File.Delete(PointerFile) Else IO.File.WriteAllText(PointerFile, saved)
+    End Sub
+End Class

@@ -10,7 +10,7 @@ Public Class StartTests
                              End Sub)
         Assert.True(form.DToolStripMenuItem1.Checked)
         Assert.False(form.DToolStripMenuItem.Checked)
-        Assert.False(form.DisplayModeToolStripMenuItem.Visible)
+        Assert.False(form.DisplayModeToolStripMenuItem.Available)
         Assert.True(form.WireframeToolStripMenuItem.Checked)
         Assert.False(form.vp.Rendered.PlanarReflections)
     End Sub
