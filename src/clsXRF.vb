@@ -79,7 +79,7 @@ Public Class clsXRF
                         ' For example, part ABC123 is saved as
                         ' ...\LanleVel\ProjectSpec4\images\ABC123.png under the common application
                         ' data folder.
-                        Dim exportfilename As String = String.Format("{0}\LanleVel\ProjectSpec4\images\{1}.png", programdata, block_pn)
+                        Dim exportfilename As String = Path.Combine(programdata, "LanleVel", "ProjectSpec4", "images", block_pn & ".png")
                         frmMain.SaveIMG(exportfilename, False, False)
 
                     Else

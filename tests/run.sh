@@ -8,7 +8,9 @@ passed=0
 failed=0
 tests=$(awk '/Public Class/ { c = $3 } /<Fact/ { f = 1 } /Public Sub/ && f { sub(/\(.*/, "", $3); print "PartPreview.Tests." c "." $3; f = 0 }' ../tests/PartPreview.Tests/*.vb)
 for t in ${1:-$tests}; do
-    out=$(timeout 300 mono xunit.console.exe PartPreview.Tests.dll -method "$t" -noappdomain -nologo 2>&1)
+    # Output goes to a file: programs that a test starts may outlive it.
+    timeout 300 mono xunit.console.exe PartPreview.Tests.dll -method "$t" -noappdomain -nologo > test.log 2>&1
+    out=$(cat test.log)
     if echo "$out" | grep -q "Total: 1, Errors: 0, Failed: 0"; then
         passed=$((passed + 1)); echo "PASS $t"
     else

@@ -88,10 +88,10 @@ End Module
 Friend Module Dialogs
     ''' <summary>Runs the action once on the first open form of type T (a dialog that the program
     ''' shows modally), from a timer that ticks inside the dialog's message loop.</summary>
-    Public Sub WhenShown(Of T As Form)(action As Action(Of T))
+    Public Sub WhenShown(Of T As Form)(action As Action(Of T), Optional title As String = Nothing)
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick, Sub()
-                                   Dim dialog = Application.OpenForms.OfType(Of T)().FirstOrDefault()
+                                   Dim dialog = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) title Is Nothing OrElse f.Text = title)
                                    If dialog Is Nothing OrElse Not dialog.Visible Then Return
                                    timer.Stop()
                                    action(dialog)
