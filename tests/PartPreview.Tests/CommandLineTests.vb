@@ -3,7 +3,9 @@ Public Class CommandLineTests
 
     Private Shared Function TwoParts() As PartData
         Dim data As New PartData
+        data.AddPsm("PACME2.PSM", "P1_2D:1")
         data.AddPsm("PACME3.PSM", "P1_3D:3")
+        data.AddPsm("QACME2.PSM", "Q2_2D:1")
         data.AddPsm("QACME3.PSM", "Q2_3D:2")
         Directory.CreateDirectory(Images)
         For Each pn In {"P1", "P2"}
