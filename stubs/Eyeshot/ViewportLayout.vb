@@ -141,21 +141,23 @@ Namespace Eyeshot
         End Sub
 
         Public Function RenderToBitmap() As Bitmap
-            Dim bmp As New Bitmap(Math.Max(1, Width), Math.Max(1, Height))
+            Return Render(1)
+        End Function
+
+        Public Sub WriteToFileRaster(scale As Integer, fileName As String, format As ImageFormat, ParamArray options() As Object)
+            Using bmp As Bitmap = Render(scale)
+                bmp.Save(fileName, format)
+            End Using
+        End Sub
+
+        ''' <summary>The drawing in a new bitmap of scale times the control's size.</summary>
+        Private Function Render(scale As Integer) As Bitmap
+            Dim bmp As New Bitmap(Math.Max(1, Width * scale), Math.Max(1, Height * scale))
             Using g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(bmp)
                 Draw(g, bmp.Width, bmp.Height)
             End Using
             Return bmp
         End Function
-
-        Public Sub WriteToFileRaster(scale As Integer, fileName As String, format As ImageFormat, ParamArray options() As Object)
-            Using bmp As New Bitmap(Math.Max(1, Width * scale), Math.Max(1, Height * scale))
-                Using g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(bmp)
-                    Draw(g, bmp.Width, bmp.Height)
-                End Using
-                bmp.Save(fileName, format)
-            End Using
-        End Sub
 
         ''' <summary>The index of the last-drawn visible entity whose drawn edge or face lies within
         ''' a few pixels of the point, else -1.</summary>

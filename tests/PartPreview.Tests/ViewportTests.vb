@@ -3,10 +3,6 @@ Imports devDept.Eyeshot
 Imports devDept.Eyeshot.Entities
 
 Public Class ViewportTests
-    Private Shared Function LayersMenu(form As frmMain) As ToolStripMenuItem
-        Return form.LayersToolStripMenuItem
-    End Function
-
     <Fact>
     Public Sub OpenByFileLoadsTheDrawingAndItsLayers()
         Dim form = StartMain(Sub(s) s.display3d = False)
@@ -17,7 +13,7 @@ Public Class ViewportTests
         Assert.IsType(Of Quad)(form.vp.Entities(1))
         Assert.IsType(Of Triangle)(form.vp.Entities(2))
         Assert.True(form.DToolStripMenuItem.Checked)
-        Dim items = LayersMenu(form).DropDownItems.Cast(Of ToolStripMenuItem)().ToList()
+        Dim items = form.LayersToolStripMenuItem.DropDownItems.Cast(Of ToolStripMenuItem)().ToList()
         Assert.Equal({"Turn On All", "WALLS", "LID", "FLOOR"}, items.Select(Function(i) i.Text).ToArray())
         Assert.True(items.Skip(1).All(Function(i) i.Checked))
         Assert.Equal(Color.Red.ToArgb(), form.vp.Layers(0).Color.ToArgb())
@@ -82,7 +78,7 @@ Public Class ViewportTests
     Public Sub LayerItemsTurnLayersOffAndOn()
         Dim form = StartMain()
         form.OpenDXF(SampleDxf(Path.Combine(TempFolder("dxf"), "part.dxf")), True)
-        Dim items = LayersMenu(form).DropDownItems.Cast(Of ToolStripMenuItem)().ToList()
+        Dim items = form.LayersToolStripMenuItem.DropDownItems.Cast(Of ToolStripMenuItem)().ToList()
         items(2).Checked = False
         Assert.False(form.vp.Layers(1).Visible)
         Assert.True(form.vp.Layers(0).Visible)
@@ -148,7 +144,7 @@ Public Class ViewportTests
     Public Sub ExportAsWebGLWritesOneElementPerVisibleEntity()
         Dim form = StartMain()
         form.OpenDXF(SampleDxf(Path.Combine(TempFolder("dxf"), "part.dxf")), True)
-        LayersMenu(form).DropDownItems(3).PerformClick()
+        form.LayersToolStripMenuItem.DropDownItems(3).PerformClick()
         Dim page As String = Path.Combine(TempFolder("web"), "part.html")
         form.vp.DoWork(New Translators.WriteWebGL(form.vp, page))
         Dim html As String = IO.File.ReadAllText(page)
