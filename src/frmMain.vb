@@ -824,6 +824,7 @@ Public Class frmMain
                 ' layer index.
                 lyr.Color = Color.FromArgb(greyscale_lyrs(i))
             Next
+            greyscale_lyrs = Nothing
 
         End If
         My.Settings.displaygreyscale = GreyScaleToolStripMenuItem.Checked

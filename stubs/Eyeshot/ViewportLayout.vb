@@ -180,6 +180,12 @@ Namespace Eyeshot
             Return -1
         End Function
 
+        ''' <summary>A click takes the keyboard focus, so the keys typed in the viewport reach its KeyDown.</summary>
+        Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
+            Focus()
+            MyBase.OnMouseDown(e)
+        End Sub
+
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
             Draw(e.Graphics, ClientSize.Width, ClientSize.Height)
             MyBase.OnPaint(e)

@@ -32,6 +32,11 @@ Friend Module Helpers
         Loop
     End Sub
 
+    ''' <summary>Raises a control's event as its own input handling does, through its On... method.</summary>
+    Public Sub Raise(target As Control, method As String, args As EventArgs)
+        target.GetType().GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {args})
+    End Sub
+
     Public Function TempFolder(name As String) As String
         Dim folder As String = Path.Combine(Path.GetTempPath(), "pptest", name)
         If Directory.Exists(folder) Then Directory.Delete(folder, True)

@@ -2,10 +2,6 @@ Imports System.Reflection
 Imports devDept.Eyeshot.Entities
 
 Public Class MaterialTests
-    Private Shared Sub Raise(target As Control, method As String, args As EventArgs)
-        target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {args})
-    End Sub
-
     <Fact>
     Public Sub SetMaterialAppliesTheChosenImageToTheClickedLayer()
         Dim library As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles), "/LanleVel/ProjectRender/Manufacturer_Libraries/PPTestLib")

@@ -72,6 +72,9 @@ Public Class ViewportTests
         form.GreyScaleToolStripMenuItem.PerformClick()
         Assert.False(form.GreyScaleToolStripMenuItem.Checked)
         Assert.Equal(Color.Red.ToArgb(), form.vp.Layers(0).Color.ToArgb())
+        form.OpenDXF(WriteDxf(Path.Combine(TempFolder("dxf2"), "more.dxf"), {"A:4", "B:6", "C:2", "D:4", "E:6"}, "E|0,0,0|9,0,0"), True)
+        Assert.Equal({Color.Cyan, Color.Magenta, Color.Yellow, Color.Cyan, Color.Magenta}.Select(Function(c) c.ToArgb()), form.vp.Layers.Select(Function(l) l.Color.ToArgb()))
+        Assert.Equal(6, form.LayersToolStripMenuItem.DropDownItems.Count)
     End Sub
 
     <Fact>
@@ -85,6 +88,27 @@ Public Class ViewportTests
         items(0).PerformClick()
         Assert.True(form.vp.Layers.All(Function(l) l.Visible))
         Assert.True(items.Skip(1).All(Function(i) i.Checked))
+    End Sub
+
+    <Fact>
+    Public Sub F1SwapsTheViewportMenuAlsoAfterADialog()
+        Dim form = StartMain()
+        ' A key reaches the viewport's KeyDown only while it has the keyboard focus.
+        Dim pressF1 = Sub() If form.vp.Focused Then Raise(form.vp, "OnKeyDown", New KeyEventArgs(Keys.F1))
+        Assert.Same(form.ctxMain, form.vp.ContextMenuStrip)
+        pressF1()
+        Assert.Same(form.ctxHidden, form.vp.ContextMenuStrip)
+        pressF1()
+        Assert.Same(form.ctxMain, form.vp.ContextMenuStrip)
+
+        WhenShown(Of frmPartInfo)(Sub(dialog) dialog.Close())
+        form.InfoToolStripMenuItem.PerformClick()
+        Pump(100)
+        Raise(form.vp, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 50, 50, 0))
+        pressF1()
+        Assert.Same(form.ctxHidden, form.vp.ContextMenuStrip)
+        pressF1()
+        Assert.Same(form.ctxMain, form.vp.ContextMenuStrip)
     End Sub
 
     <Fact>
