@@ -34,7 +34,7 @@ Public Class clsCommon
             ' before appending.
             Dim tempPath As String = clsVars.logPath & "\Part_Preview_Error_Log.txt"
             'delete if greater than 1 MB
-            If IO.File.Exists(tempPath) AndAlso clsFile.GetFilesize(tempPath) > 1024 Then clsFile.DeleteFile(tempPath)
+            If IO.File.Exists(tempPath) AndAlso clsFile.GetFilesize(tempPath) > 1024 Then clsFile.DeleteFile(tempPath, False)
             'write to file
             Dim file As New FileStream(tempPath, FileMode.Append, FileAccess.Write)
             Dim textFile As New StreamWriter(file)

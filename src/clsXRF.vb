@@ -86,7 +86,7 @@ Public Class clsXRF
                         With frmMain.vp
                             .Clear()
                             .ProgressBar.Visible = True
-                            .ProgressBar.Text = clsVars.mypn & " not found in XRF"
+                            .ProgressBar.Text = block_pn & " not found in XRF"
                             .ProgressBar.Value = 0
                             .Invalidate()
                             imgfile = ""

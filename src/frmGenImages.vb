@@ -3,7 +3,7 @@ Public Class frmGenImages
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim mylist As String = ""
         ' The text box forces upper case, so stored part numbers are upper case.
-        Dim parts() As String = TextBox2.Text.Trim.Split(vbCrLf)
+        Dim parts() As String = TextBox2.Text.Trim.Split({vbCrLf}, StringSplitOptions.None)
         For Each part In parts
             If part <> "" And part <> " " Then
                 ' The list is saved as pipe-separated entries with a trailing "|". Load splits on

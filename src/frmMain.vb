@@ -246,7 +246,7 @@ Public Class frmMain
             Dim mypns As String = ""
             ' Blank and single-space entries are dropped and the rest are joined with "|". For
             ' example, "A", "B" becomes "A|B" once the trailing "|" is trimmed.
-            Dim mylist() As String = clsVars.mypns.Trim().Split(vbCrLf)
+            Dim mylist() As String = clsVars.mypns.Trim().Split({vbCrLf}, StringSplitOptions.None)
             For Each mypn As String In mylist
                 If mypn <> "" And mypn <> " " Then
                     mypns &= mypn & "|"
@@ -495,12 +495,11 @@ Public Class frmMain
                 End Select
                 clsCommon.WriteErrorLog("Finished image file " & mypath)
                 ' Marker files next to the image: ".1" after an image is written, ".0" when there
-                ' was nothing to draw. For example, "out\A.png" gives "out\A.1". CreateNew throws
-                ' if the marker already exists; the catch then logs it and the exit step below is
-                ' skipped.
+                ' was nothing to draw. For example, "out\A.png" gives "out\A.1". A marker left by an
+                ' earlier run is overwritten.
                 If create10files Then
                     Dim fpath As String = Path.ChangeExtension(mypath, ".1")
-                    Using mystream As New IO.FileStream(fpath, IO.FileMode.CreateNew, IO.FileAccess.Write)
+                    Using mystream As New IO.FileStream(fpath, IO.FileMode.Create, IO.FileAccess.Write)
                     End Using
                     If File.Exists(fpath) = True Then
                         clsCommon.WriteErrorLog("Finished writing " & fpath)
@@ -510,7 +509,7 @@ Public Class frmMain
 
             Else
                 If create10files Then
-                    Using mystream As New IO.FileStream(Path.ChangeExtension(mypath, ".0"), IO.FileMode.CreateNew, IO.FileAccess.Write)
+                    Using mystream As New IO.FileStream(Path.ChangeExtension(mypath, ".0"), IO.FileMode.Create, IO.FileAccess.Write)
                     End Using
                 End If
             End If
@@ -546,6 +545,7 @@ Public Class frmMain
 
         Dim myGr As Graphics = Graphics.FromImage(myNewImage)
         myGr.DrawImage(myimage, 0, 0, myWidth, myHeight)
+        myGr.Dispose()
         For myx = 0 To myWidth - 1
             For myy = 0 To myHeight - 1
                 If (myNewImage.GetPixel(myx, myy).ToArgb = mycolor.ToArgb) Then
@@ -596,6 +596,7 @@ Public Class frmMain
         Dim memstream As New MemoryStream
         ' The archive entry must be named exactly "<material name>.jpg".
         myextract.ExtractFile(mymatname & ".jpg", memstream)
+        myextract.Dispose()
         Dim imgstream As New MemoryStream(memstream.GetBuffer)
         image1 = New Bitmap(imgstream)
         Dim mat As New devDept.Graphics.Material(image1)
@@ -648,7 +649,7 @@ Public Class frmMain
 
         If frmGen.ShowDialog() = DialogResult.OK Then
             Dim mypns As String = ""
-            Dim mylist() As String = frmGen.TextBox2.Text.Trim().Split(vbCrLf)
+            Dim mylist() As String = frmGen.TextBox2.Text.Trim().Split({vbCrLf}, StringSplitOptions.None)
             For Each mypn As String In mylist
                 If mypn <> "" And mypn <> " " Then
                     mypns &= mypn & "|"
@@ -797,9 +798,9 @@ Public Class frmMain
     End Sub
 
     Private Sub GreyScaleToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles GreyScaleToolStripMenuItem.Click
-        ' Greyscale is refused in hidden-lines mode; the check is cleared and the setting is not
-        ' saved.
-        If vp.DisplayMode = displayType.HiddenLines Then
+        ' Turning greyscale on is refused in hidden-lines mode; the check is cleared and the
+        ' setting is not saved. Turning it off works in every mode.
+        If vp.DisplayMode = displayType.HiddenLines AndAlso GreyScaleToolStripMenuItem.Checked Then
             GreyScaleToolStripMenuItem.CheckState = CheckState.Unchecked
             Exit Sub
         End If
@@ -915,7 +916,7 @@ Public Class frmMain
 
 
     Private Declare Function SetForegroundWindow Lib "user32" _
-       (ByVal hWnd As Long) As Long
+       (ByVal hWnd As IntPtr) As Integer
 
 
     Private Sub DetachWindowToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DetachWindowToolStripMenuItem.Click

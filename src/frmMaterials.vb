@@ -251,6 +251,7 @@ Public Class frmMaterials
                     End Try
 
                 Next
+                szall.Dispose()
 
             End If
         Catch ex As Exception

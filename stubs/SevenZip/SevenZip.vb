@@ -23,6 +23,7 @@ Public Class ProgressEventArgs
 End Class
 
 Public Class SevenZipExtractor
+    Implements IDisposable
     Private ReadOnly archiveName As String
     Private ReadOnly password As String
 
@@ -59,5 +60,9 @@ Public Class SevenZipExtractor
                 Loop
             End Using
         End Using
+    End Sub
+
+    ''' <summary>Nothing to release: each call opens and closes the archive itself.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
     End Sub
 End Class

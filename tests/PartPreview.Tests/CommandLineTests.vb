@@ -40,9 +40,12 @@ Public Class CommandLineTests
     Public Sub HiddenExportWritesTheImageAndMarker()
         Using data = TwoParts()
             Dim folder As String = TempFolder("export")
-            Using p = Run("PN", "ACME", "P1", "IMG", Path.Combine(folder, "P1.png"))
-                Assert.True(p.WaitForExit(60000))
-            End Using
+            ' The second export to the same path finds the marker of the first and ends too.
+            For Each attempt In {1, 2}
+                Using p = Run("PN", "ACME", "P1", "IMG", Path.Combine(folder, "P1.png"))
+                    Assert.True(p.WaitForExit(60000))
+                End Using
+            Next
             Assert.True(IO.File.Exists(Path.Combine(folder, "P1.png")))
             Assert.True(IO.File.Exists(Path.Combine(folder, "P1.1")))
             Using p = Run("PN", "ACME", "P9", "IMG", Path.Combine(folder, "P9.png"))
@@ -57,7 +60,7 @@ Public Class CommandLineTests
     <Fact>
     Public Sub BatchWritesEachPartsImage()
         Using data = TwoParts()
-            Using p = Run("PNS", "ACME;P1" & vbCrLf & "ACME;P2")
+            Using p = Run("PNS", "ACME;P1" & vbCrLf & " " & vbCrLf & "ACME;P2")
                 Assert.True(p.WaitForExit(90000))
             End Using
             Assert.True(IO.File.Exists(Path.Combine(Images, "P1.png")))
@@ -111,6 +114,7 @@ Public Class CommandLineTests
                                                               End Sub, "Open")
                                            dialog.Button2.PerformClick()
                                            listed = dialog.TextBox2.Text
+                                           dialog.TextBox2.Text = listed.Replace(vbCrLf, vbCrLf & " " & vbCrLf)
                                            dialog.Button1.PerformClick()
                                        End Sub)
             form.GenerateImagesToolStripMenuItem.PerformClick()

@@ -82,5 +82,16 @@ Public Class NativeTests
         clsCommon.WriteErrorLog("third")
         Assert.EndsWith(" ---- third" & vbCrLf, ReadLog())
         Assert.DoesNotContain("first", ReadLog())
+        ' A log past 1 MB that can't be deleted (made immutable, which holds for root too) is
+        ' left as it is.
+        Dim log As String = Path.Combine(clsVars.logPath, "Part_Preview_Error_Log.txt")
+        IO.File.AppendAllText(log, New String("x"c, 1100 * 1024))
+        Process.Start("chattr", "+i """ & log & """").WaitForExit()
+        Try
+            clsCommon.WriteErrorLog("fourth")
+        Finally
+            Process.Start("chattr", "-i """ & log & """").WaitForExit()
+        End Try
+        Assert.Contains(" ---- third", ReadLog())
     End Sub
 End Class
