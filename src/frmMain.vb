@@ -49,18 +49,14 @@ Public Class frmMain
             ' ReDim takes an upper bound, so this gives Count + 1 slots. Each slot keeps a layer's
             ' original ARGB color while greyscale is on.
             If GreyScaleToolStripMenuItem.Checked = True Then ReDim greyscale_lyrs(vp.Layers.Count)
-            ' Items(3) is the Layers entry only because of its position in ctxHidden: Set
-            ' Material, Enable Stopwatch, Hardware Acceleration, Layers. Reordering that menu
-            ' breaks this lookup and the matching ones in Layers and turnonlyrs.
-            Dim item2 As ToolStripMenuItem = CType(ctxHidden.Items(3), ToolStripMenuItem)
-            item2.DropDownItems.Clear()
+            LayersToolStripMenuItem.DropDownItems.Clear()
             Dim menuitem2 As New ToolStripMenuItem
             menuitem2.Text = "Turn On All"
             menuitem2.Name = "Turn On All"
             AddHandler menuitem2.Click, Sub()
                                             turnonlyrs()
                                         End Sub
-            item2.DropDownItems.Add(menuitem2)
+            LayersToolStripMenuItem.DropDownItems.Add(menuitem2)
 
             For i = 0 To vp.Layers.Count - 1
                 Dim lyr As Layer = vp.Layers.Item(i)
@@ -92,7 +88,7 @@ Public Class frmMain
                                                         Layers()
                                                     End Sub
 
-                item2.DropDownItems.Add(menuItem)
+                LayersToolStripMenuItem.DropDownItems.Add(menuItem)
 
             Next
 
@@ -114,7 +110,7 @@ Public Class frmMain
 
     Private Sub Layers()
         Try
-            Dim menuItem As ToolStripMenuItem = CType(ctxHidden.Items(3), ToolStripMenuItem)
+            Dim menuItem As ToolStripMenuItem = LayersToolStripMenuItem
             Dim newState As CheckState
             For i As Integer = 0 To menuItem.DropDownItems.Count - 1
                 ' CInt(True) is -1 in Visual Basic, so negating it gives 1 (CheckState.Checked),
@@ -163,7 +159,7 @@ Public Class frmMain
 
     Public Sub turnonlyrs()
         vp.Layers.TurnAllOn()
-        Dim myitem As ToolStripMenuItem = CType(ctxHidden.Items(3), ToolStripMenuItem)
+        Dim myitem As ToolStripMenuItem = LayersToolStripMenuItem
         For i As Integer = 0 To myitem.DropDownItems.Count - 1
             If myitem.DropDownItems(i).Text <> "Turn On All" Then
                 CType(myitem.DropDownItems(i), ToolStripMenuItem).Checked = True
