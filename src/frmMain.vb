@@ -584,8 +584,7 @@ Public Class frmMain
     End Function
 
     Private Sub SetMaterial(ByVal mympos As System.Drawing.Point, ByVal mymatname As String)
-        Dim seveneZip As String = Application.StartupPath & "\7z.dll"
-        SevenZip.SevenZipBase.SetLibraryPath(seveneZip)
+        SevenZip.SevenZipBase.SetLibraryPath(my7zdll)
         Dim myextract As SevenZipExtractor
         Dim image1 As System.Drawing.Bitmap
         myextract = New SevenZipExtractor(frmMaterials.myprm, "ARCHIVE_PASSWORD")
@@ -609,31 +608,31 @@ Public Class frmMain
         ' Walk backwards because each converted entity is removed at index and appended at the
         ' end. Appended meshes then sit above the current index and are never visited again.
         For index As Integer = vp.Entities.Count - 1 To 0 Step -1
-            Dim myqqq As Entities.Entity = vp.Entities(index)
+            Dim ent As Entities.Entity = vp.Entities(index)
             ' Every entity on the clicked entity's layer is converted, not just the clicked one.
             ' Only Mesh, Quad and Triangle are changed; Quad and Triangle use their first polygon
             ' mesh.
-            If myqqq.LayerIndex = myent.LayerIndex Then
-                If TypeOf myqqq Is Mesh Then
-                    Dim mm As Mesh = myqqq
-                    Dim mmm As Mesh = ConverttoMesh(mm)
-                    mmm.ApplyMaterial(mymatname, textureMappingType.Parametric, 0.5, 0.5)
+            If ent.LayerIndex = myent.LayerIndex Then
+                If TypeOf ent Is Mesh Then
+                    Dim mm As Mesh = ent
+                    Dim mymesh As Mesh = ConverttoMesh(mm)
+                    mymesh.ApplyMaterial(mymatname, textureMappingType.Parametric, 0.5, 0.5)
                     vp.Entities.RemoveAt(index)
-                    vp.Entities.Add(mmm, myqqq.LayerIndex)
+                    vp.Entities.Add(mymesh, ent.LayerIndex)
                 End If
-                If TypeOf myqqq Is Quad Then
-                    Dim mm As Quad = myqqq
-                    Dim mmm As Mesh = ConverttoMesh(mm.GetPolygonMeshes()(0))
-                    mmm.ApplyMaterial(mymatname, textureMappingType.Parametric, 0.5, 0.5)
+                If TypeOf ent Is Quad Then
+                    Dim mm As Quad = ent
+                    Dim mymesh As Mesh = ConverttoMesh(mm.GetPolygonMeshes()(0))
+                    mymesh.ApplyMaterial(mymatname, textureMappingType.Parametric, 0.5, 0.5)
                     vp.Entities.RemoveAt(index)
-                    vp.Entities.Add(mmm, myqqq.LayerIndex)
+                    vp.Entities.Add(mymesh, ent.LayerIndex)
                 End If
-                If TypeOf myqqq Is Triangle Then
-                    Dim mm As Triangle = myqqq
-                    Dim mmm As Mesh = ConverttoMesh(mm.GetPolygonMeshes()(0))
-                    mmm.ApplyMaterial(mymatname, textureMappingType.Parametric, 0.5, 0.5)
+                If TypeOf ent Is Triangle Then
+                    Dim mm As Triangle = ent
+                    Dim mymesh As Mesh = ConverttoMesh(mm.GetPolygonMeshes()(0))
+                    mymesh.ApplyMaterial(mymatname, textureMappingType.Parametric, 0.5, 0.5)
                     vp.Entities.RemoveAt(index)
-                    vp.Entities.Add(mmm, myqqq.LayerIndex)
+                    vp.Entities.Add(mymesh, ent.LayerIndex)
                 End If
             End If
         Next

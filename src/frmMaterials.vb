@@ -219,7 +219,7 @@ Public Class frmMaterials
                 Dim temp As String
                 ' This must run before the extractor is created. It expects 7z.dll next to the
                 ' executable.
-                SevenZipBase.SetLibraryPath(System.Windows.Forms.Application.StartupPath & "\7z.dll")
+                SevenZipBase.SetLibraryPath(my7zdll)
                 Dim szall As New SevenZipExtractor(myprm, "ARCHIVE_PASSWORD")
                 AddHandler szall.Extracting, AddressOf Me.extend
 
