@@ -8,8 +8,8 @@ Public Class clsFile
     ''' </summary>
     Public Shared Sub CreateFolder(myfolder As String)
         Try
-            If Directory.Exists((myfolder)) = False Then
-                Directory.CreateDirectory((myfolder))
+            If Directory.Exists(myfolder) = False Then
+                Directory.CreateDirectory(myfolder)
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)

@@ -45,7 +45,7 @@ Public Class clsXRF
         End Try
     End Sub
 
-    Public Shared Sub GetBlock_Multi(ByVal mypn As String)
+    Public Shared Sub GetBlock_Multi(ByVal mypns As String)
         Try
             frmMain.vp.CancelWork()
 
@@ -53,7 +53,7 @@ Public Class clsXRF
 
             ' Expects entries like "mfg;pn|mfg;pn". Empty entries are skipped. An entry without
             ' ";" throws, and that ends the whole list.
-            Dim blocks As String() = mypn.Split("|")
+            Dim blocks As String() = mypns.Split("|")
 
             For Each block_data As String In blocks
                 If block_data <> "" Then
@@ -140,7 +140,7 @@ Public Class clsXRF
             If Not Directory.Exists(mydirname3d) Then
                 WriteErrorLog("Creating temp folder at " & mydirname3d)
                 Try
-                    Dim di As DirectoryInfo = Directory.CreateDirectory(mydirname3d)
+                    Directory.CreateDirectory(mydirname3d)
                 Catch ex As Exception
                     WriteErrorLog("Creating temp folder - " & ex.ToString)
                 End Try
@@ -149,7 +149,7 @@ Public Class clsXRF
             If Not Directory.Exists(mydirname2d) Then
                 WriteErrorLog("Creating temp folder at " & mydirname2d)
                 Try
-                    Dim di As DirectoryInfo = Directory.CreateDirectory(mydirname2d)
+                    Directory.CreateDirectory(mydirname2d)
                 Catch ex As Exception
                     WriteErrorLog("Creating temp folder - " & ex.ToString)
                 End Try
@@ -208,7 +208,7 @@ Public Class clsXRF
         With frmMain.vp
             .ProgressBar.Visible = True
             .ProgressBar.Text = e.UserState.ToString
-            .ProgressBar.Value = CInt(e.ProgressPercentage.ToString)
+            .ProgressBar.Value = e.ProgressPercentage
             .Invalidate()
         End With
     End Sub

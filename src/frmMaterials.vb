@@ -216,7 +216,6 @@ Public Class frmMaterials
             ' only clears the list.
             If e.Node.Tag <> "" Then
 
-                Dim temp As String
                 ' This must run before the extractor is created. It expects 7z.dll next to the
                 ' executable.
                 SevenZipBase.SetLibraryPath(my7zdll)
@@ -229,13 +228,12 @@ Public Class frmMaterials
                 Dim mybit As Bitmap
                 Dim mycount As Integer = 0
 
-                For Each bit In e.Node.Tag.ToString.Split("|"c)
+                For Each matname In e.Node.Tag.ToString.Split("|"c)
 
-                    temp = bit
                     Try
 
                         Dim cb1 As New MemoryStream()
-                        szall.ExtractFile(temp & ".jpg", cb1)
+                        szall.ExtractFile(matname & ".jpg", cb1)
                         mybit = New Bitmap(New MemoryStream(cb1.GetBuffer))
 
                         ' Aqua pixels are treated as transparent.
@@ -243,7 +241,7 @@ Public Class frmMaterials
 
                         ' The image index equals the count of images added so far. A failed
                         ' extract or decode skips both steps, which keeps them aligned.
-                        lvwMat.Items.Add(temp, mycount)
+                        lvwMat.Items.Add(matname, mycount)
                         mycount += 1
 
                     Catch ex As Exception
