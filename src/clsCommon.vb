@@ -32,11 +32,11 @@ Public Class clsCommon
             clsFile.CreateFolder(clsVars.logPath)
             ' GetFilesize is in kilobytes, so the 1024 check means 1 MB; a 1025 KB log is deleted
             ' before appending.
-            Dim tempPath As String = clsVars.logPath & "\Part_Preview_Error_Log.txt"
+            Dim logFile As String = clsVars.logPath & "\Part_Preview_Error_Log.txt"
             'delete if greater than 1 MB
-            If IO.File.Exists(tempPath) AndAlso clsFile.GetFilesize(tempPath) > 1024 Then clsFile.DeleteFile(tempPath, False)
+            If IO.File.Exists(logFile) AndAlso clsFile.GetFilesize(logFile) > 1024 Then clsFile.DeleteFile(logFile, False)
             'write to file
-            Dim file As New FileStream(tempPath, FileMode.Append, FileAccess.Write)
+            Dim file As New FileStream(logFile, FileMode.Append, FileAccess.Write)
             Dim textFile As New StreamWriter(file)
             ' Invariant culture keeps the timestamp format fixed across locales.
             textFile.Write(System.DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss.fff", CultureInfo.InvariantCulture) & " ---- " & mymessage & vbCrLf)

@@ -69,18 +69,18 @@ Public Class clsVars
     End Sub
 
     Public Shared Sub GetPointers()
-        Dim mydirname As Object = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\LanleVel\PSSymbolsPointer.ini"
-        clsCommon.WriteErrorLog("PSSymbolsPointer = " & mydirname)
-        txtSymbols = clsCommon.ReadINI(mydirname, "SyladsSymbols", "Path", "").TrimEnd("\")
+        Dim myinifile As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\LanleVel\PSSymbolsPointer.ini"
+        clsCommon.WriteErrorLog("PSSymbolsPointer = " & myinifile)
+        txtSymbols = clsCommon.ReadINI(myinifile, "SyladsSymbols", "Path", "").TrimEnd("\")
         ' txtMfgSupport always ends in "\", so the empty check below trims it first.
-        txtMfgSupport = clsCommon.ReadINI(mydirname, "MfgSupportFiles", "Path", "").TrimEnd("\") & "\"
+        txtMfgSupport = clsCommon.ReadINI(myinifile, "MfgSupportFiles", "Path", "").TrimEnd("\") & "\"
         ' Each early exit leaves the other path as it was read, even if that path is valid.
         If txtSymbols = "" Then
-            clsCommon.WriteErrorLog(mydirname & " is missing a path for symbols.")
+            clsCommon.WriteErrorLog(myinifile & " is missing a path for symbols.")
             Exit Sub
         End If
         If txtMfgSupport.TrimEnd("\") = "" Then
-            clsCommon.WriteErrorLog(mydirname & " is missing a path for mfgsupport.")
+            clsCommon.WriteErrorLog(myinifile & " is missing a path for mfgsupport.")
             Exit Sub
         End If
         clsCommon.WriteErrorLog("SyladsSymbols = " & txtSymbols)

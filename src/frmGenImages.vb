@@ -34,14 +34,14 @@ Public Class frmGenImages
             FileList.Filter = "SIF File|*.sif"
             If FileList.ShowDialog() = DialogResult.OK Then
                 Dim line As String = ""
-                Dim tempcur_name As String = ""
-                Dim tempcur_rev As String = ""
+                Dim tempcur_pn As String = ""
+                Dim tempcur_mfg As String = ""
                 Dim tempitem As String = ""
                 Dim tempvalue As String = ""
                 Using myreader As StreamReader = New StreamReader(FileList.FileName)
                     ' A part is added only when an EC line follows a PN line. A new PN clears the
-                    ' pending revision. Lines without "=" are ignored, and any text after a second
-                    ' "=" is dropped.
+                    ' pending manufacturer. Lines without "=" are ignored, and any text after a
+                    ' second "=" is dropped.
                     line = myreader.ReadLine
                     Do While Not line Is Nothing
                         tempvalue = ""
@@ -52,17 +52,17 @@ Public Class frmGenImages
                             tempvalue = myitems(1)
                         End If
                         If tempitem = "PN" Then
-                            tempcur_name = tempvalue
-                            tempcur_rev = ""
+                            tempcur_pn = tempvalue
+                            tempcur_mfg = ""
                         End If
                         If tempitem = "EC" Then
-                            tempcur_rev = tempvalue
-                            If Not tempcur_name.Contains(".SIF") And tempcur_name <> "" And tempcur_rev <> "" Then
-                                ' Entries are written as "revision;name" and appended to the
-                                ' existing text rather than replacing it.
-                                TextBox2.Text &= tempcur_rev & ";" & tempcur_name & vbCrLf
-                                tempcur_name = ""
-                                tempcur_rev = ""
+                            tempcur_mfg = tempvalue
+                            If Not tempcur_pn.Contains(".SIF") And tempcur_pn <> "" And tempcur_mfg <> "" Then
+                                ' Entries are written as "manufacturer;part number" and appended
+                                ' to the existing text rather than replacing it.
+                                TextBox2.Text &= tempcur_mfg & ";" & tempcur_pn & vbCrLf
+                                tempcur_pn = ""
+                                tempcur_mfg = ""
                             End If
                         End If
                         line = myreader.ReadLine()
